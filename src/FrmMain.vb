@@ -198,7 +198,7 @@ Public Class FrmMain
                 ' The new row is addressed by nRecordsError, so the row count must match
                 ' nRecordsError. IDs run 1, 2, 3 for rows 0, 1, 2.
                 .Rows(nRecordsError)("ID") = nRecordsError + 1
-                .Rows(nRecordsError)("TickCount") = My.Computer.Clock.TickCount.ToString
+                .Rows(nRecordsError)("TickCount1") = My.Computer.Clock.TickCount.ToString
                 .Rows(nRecordsError)("Time1") = Now.ToString("HH:mm:ss")
                 If nDisplayMode = CommonParity.DisplayMode.HexMode Then
                     .Rows(nRecordsError)("Data1") = strOriginHex

@@ -5,6 +5,7 @@ Module Main
     Enum WorkMode
         Normal = 0
         Master = 1
+        SlaveOnDemand = 2
     End Enum
 
     Public strDataPath As String = ""
