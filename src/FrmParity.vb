@@ -73,7 +73,7 @@ Public Class FrmParity
                 ' Main data ignores the encoding buttons and always uses the same conversion as
                 ' the ASCII option.
                 Select Case nDisplayMode
-                    Case DisplayMode.HexMode
+                    Case DisplayMode.CharMode
                         TxtHex.Text = StringToHexChars(strTemp)
                         TxtString.Clear()
                     Case Else
