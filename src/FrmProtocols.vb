@@ -200,6 +200,9 @@ Public Class FrmProtocols
             Exit Sub
         End If
 
+        ' No current cell may point at a deleted row when the grid is bound again; Mono's grid
+        ' throws on one.
+        Dgv.CurrentCell = Nothing
         myData.DeleteAll()
         rt = myData.WriteData
         If rt = -1 Then

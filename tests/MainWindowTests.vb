@@ -1,8 +1,8 @@
 Public Class MainWindowTests
 
     ''' <summary>Shows the main window as the program does, with a fresh database beside it.</summary>
-    Friend Shared Function OpenMain() As FrmMain
-        NewDatabase()
+    Friend Shared Function OpenMain(Optional bDatabase As Boolean = True) As FrmMain
+        If bDatabase Then NewDatabase() Else IO.File.Delete(IO.Path.Combine(TestTCP.My.Application.Info.DirectoryPath, "PortBytes.accdb"))
         Dim fm = TestTCP.My.MyProject.Forms.FrmMain
         fm.Show()
         Return fm
@@ -88,7 +88,7 @@ Public Class MainWindowTests
                   ' Enter in the data box sends too.
                   SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_CRC, EndMark.Add_CRLF)
                   fm.TxtData.Text = "01 03 00 00 00 01"
-                  GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fm.TxtData, {New KeyEventArgs(Keys.Enter)})
+                  Raise(fm.TxtData, "OnKeyUp", New KeyEventArgs(Keys.Enter))
                   Assert.Equal(New Byte() {1, 3, 0, 0, 0, 1, &H84, &HA, &HD, &HA}, Receive(s, 10))
                   Assert.Contains(">010300000001840A0D0A", fm.TxtResult.Text)
                   s.Close()

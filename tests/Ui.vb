@@ -66,6 +66,15 @@ Module Ui
         Return text
     End Function
 
+    ''' <summary>Raises a control's event through its protected On method, as the control would.</summary>
+    Sub Raise(ctl As Control, strMethod As String, e As EventArgs)
+        Dim t As Type = ctl.GetType()
+        Do Until t.GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) IsNot Nothing
+            t = t.BaseType
+        Loop
+        t.GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(ctl, {e})
+    End Sub
+
     ''' <summary>A fresh PortBytes.accdb beside the program, made from the shipped schema.</summary>
     Function NewDatabase() As String
         Dim strFile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "PortBytes.accdb")
