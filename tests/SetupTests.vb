@@ -37,6 +37,9 @@ Public Class SetupTests
                       tm.Start()
                       app.Run(New String() {})
                   End Sub)
+            ' MySettings hooks its save to the first application object in the process, which may be
+            ' another test's; save as that hook does on exit.
+            TestTCP.My.Settings.Save()
             RunUI(Sub()
                       MainWindowTests.OpenMain()
                       Assert.Equal(DisplayMode.HexMode, Main.nDisplayMode)
