@@ -102,6 +102,7 @@ Public Class MainWindowTests
                   Dim peer = StartPeer()
                   Dim s = Connect(fm, peer)
                   SetModes(fm, DisplayMode.CharMode, CheckMode.Chk_None, EndMark.Add_None)
+                  Main.bSound = True
                   s.Send(Text.Encoding.ASCII.GetBytes("HELLO"))
                   Assert.True(WaitFor(Function() fm.TxtData.Text = "HELLO"))
                   Assert.Contains("<HELLO", fm.TxtResult.Text)
