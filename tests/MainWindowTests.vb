@@ -35,20 +35,12 @@ Public Class MainWindowTests
     <Fact>
     Sub StartShowsSettingsAndExitCloses()
         Dim strRemote As String = "", strStatus As String = "", bChar As Boolean
-        RunUI(Sub()
-                  Dim app = TestTCP.My.MyProject.Application
-                  Dim tm As New Windows.Forms.Timer With {.Interval = 200}
-                  AddHandler tm.Tick, Sub()
-                                          tm.Stop()
-                                          Dim fm = TestTCP.My.MyProject.Forms.FrmMain
-                                          strRemote = fm.Ts_Remote.Text
-                                          strStatus = fm.Ts_Status.Text
-                                          bChar = fm.lblChar.Visible AndAlso Not fm.lblHex.Visible
-                                          fm.Item_Exit.PerformClick()
-                                      End Sub
-                  tm.Start()
-                  app.Run(New String() {})
-              End Sub)
+        RunApp(Sub(fm)
+                   strRemote = fm.Ts_Remote.Text
+                   strStatus = fm.Ts_Status.Text
+                   bChar = fm.lblChar.Visible AndAlso Not fm.lblHex.Visible
+                   fm.Item_Exit.PerformClick()
+               End Sub)
         Assert.Equal(TestTCP.My.Settings.RemoteHost, strRemote)
         Assert.Equal("Closed", strStatus)
         Assert.True(bChar)

@@ -4,39 +4,31 @@ Public Class SetupTests
     Sub OkSavesSettingsThatHoldAfterRestart()
         Try
             NewDatabase()
-            RunUI(Sub()
-                      Dim app = TestTCP.My.MyProject.Application
-                      Dim tm As New Windows.Forms.Timer With {.Interval = 200}
-                      AddHandler tm.Tick, Sub()
-                                              tm.Stop()
-                                              Dim fm = TestTCP.My.MyProject.Forms.FrmMain
-                                              OnModal(Sub() fm.TsBt_Setup.PerformClick(), "FrmSetup",
-                                                      Sub(f)
-                                                          Dim fs = CType(f, FrmSetup)
-                                                          Assert.True(fs.Rb_DisplayChar.Checked AndAlso fs.Rb_GroupNone.Checked AndAlso fs.Rb_WorkNormal.Checked)
-                                                          Assert.Equal(TestTCP.My.Settings.RemotePort.ToString, fs.TxtRemotePort.Text)
-                                                          Assert.False(fs.ChkRecordError.Enabled)
-                                                          fs.Rb_DisplayHex.Checked = True
-                                                          fs.Rb_GroupCRC.Checked = True
-                                                          fs.Rb_EndCRLF.Checked = True
-                                                          fs.Rb_WorkMaster.Checked = True
-                                                          fs.ChkRecordError.Checked = True
-                                                          fs.ChkRecordProtocols.Checked = True
-                                                          fs.ChkSound.Checked = True
-                                                          fs.TxtRemoteHost.Text = "peer.test"
-                                                          fs.TxtRemotePort.Text = "x"
-                                                          fs.TxtDelay.Text = "5"
-                                                          fs.TxtInterval.Text = "800"
-                                                          fs.BtOK.PerformClick()
-                                                      End Sub)
-                                              Assert.Equal(10, fm.Timer_Receive.Interval)
-                                              Assert.Equal(2000, fm.Timer_Master.Interval)
-                                              Assert.True(fm.lblHex.Visible)
-                                              fm.Item_Exit.PerformClick()
-                                          End Sub
-                      tm.Start()
-                      app.Run(New String() {})
-                  End Sub)
+            RunApp(Sub(fm)
+                   OnModal(Sub() fm.TsBt_Setup.PerformClick(), "FrmSetup",
+                           Sub(f)
+                               Dim fs = CType(f, FrmSetup)
+                               Assert.True(fs.Rb_DisplayChar.Checked AndAlso fs.Rb_GroupNone.Checked AndAlso fs.Rb_WorkNormal.Checked)
+                               Assert.Equal(TestTCP.My.Settings.RemotePort.ToString, fs.TxtRemotePort.Text)
+                               Assert.False(fs.ChkRecordError.Enabled)
+                               fs.Rb_DisplayHex.Checked = True
+                               fs.Rb_GroupCRC.Checked = True
+                               fs.Rb_EndCRLF.Checked = True
+                               fs.Rb_WorkMaster.Checked = True
+                               fs.ChkRecordError.Checked = True
+                               fs.ChkRecordProtocols.Checked = True
+                               fs.ChkSound.Checked = True
+                               fs.TxtRemoteHost.Text = "peer.test"
+                               fs.TxtRemotePort.Text = "x"
+                               fs.TxtDelay.Text = "5"
+                               fs.TxtInterval.Text = "800"
+                               fs.BtOK.PerformClick()
+                           End Sub)
+                   Assert.Equal(10, fm.Timer_Receive.Interval)
+                   Assert.Equal(2000, fm.Timer_Master.Interval)
+                   Assert.True(fm.lblHex.Visible)
+                   fm.Item_Exit.PerformClick()
+               End Sub)
             ' MySettings hooks its save to the first application object in the process, which may be
             ' another test's; save as that hook does on exit.
             TestTCP.My.Settings.Save()

@@ -26,6 +26,19 @@ Module Ui
         If err IsNot Nothing Then Throw New Exception(err.ToString())
     End Sub
 
+    ''' <summary>Starts the program as its start does, and runs act once the main window is up.</summary>
+    Sub RunApp(act As Action(Of FrmMain))
+        RunUI(Sub()
+                  Dim tm As New Windows.Forms.Timer With {.Interval = 200}
+                  AddHandler tm.Tick, Sub()
+                                          tm.Stop()
+                                          act(TestTCP.My.MyProject.Forms.FrmMain)
+                                      End Sub
+                  tm.Start()
+                  TestTCP.My.MyProject.Application.Run(New String() {})
+              End Sub)
+    End Sub
+
     Function WaitFor(cond As Func(Of Boolean), Optional ms As Integer = 5000) As Boolean
         Dim sw = Stopwatch.StartNew()
         Do Until cond() OrElse sw.ElapsedMilliseconds > ms
