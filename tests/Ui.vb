@@ -28,6 +28,7 @@ Module Ui
 
     ''' <summary>Starts the program as its start does, and runs act once the main window is up.</summary>
     Sub RunApp(act As Action(Of FrmMain))
+        Dim bStuck As Boolean
         RunUI(Sub()
                   Dim tm As New Windows.Forms.Timer With {.Interval = 200}
                   AddHandler tm.Tick, Sub()
@@ -35,8 +36,17 @@ Module Ui
                                           act(TestTCP.My.MyProject.Forms.FrmMain)
                                       End Sub
                   tm.Start()
+                  ' Ends a program that did not close, so the test fails instead of hanging.
+                  Dim watchdog As New Windows.Forms.Timer With {.Interval = 20000}
+                  AddHandler watchdog.Tick, Sub()
+                                                bStuck = True
+                                                Application.ExitThread()
+                                            End Sub
+                  watchdog.Start()
                   TestTCP.My.MyProject.Application.Run(New String() {})
+                  watchdog.Dispose()
               End Sub)
+        Assert.False(bStuck, "The program did not close.")
     End Sub
 
     Function WaitFor(cond As Func(Of Boolean), Optional ms As Integer = 5000) As Boolean
