@@ -1,5 +1,6 @@
 ''' <summary>
-''' No explicit values, so members number from zero in declaration order.
+''' The first three members number from zero in declaration order; Version_97 and Version_2000
+''' name the Jet (.mdb) and ACE (.accdb) ones.
 ''' </summary>
 Public Enum AccessVersion
     Version_2003

@@ -8,10 +8,7 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbConnectionStringBuilder
         Inherits Common.DbConnectionStringBuilder
 
-        Public Property Provider As String
-            Get
-                Return If(ContainsKey("Provider"), CStr(Me("Provider")), "")
-            End Get
+        Public WriteOnly Property Provider As String
             Set(value As String)
                 Me("Provider") = value
             End Set

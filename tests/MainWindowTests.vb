@@ -2,7 +2,7 @@ Public Class MainWindowTests
 
     ''' <summary>Shows the main window as the program does, with a fresh database beside it.</summary>
     Friend Shared Function OpenMain(Optional bDatabase As Boolean = True) As FrmMain
-        If bDatabase Then NewDatabase() Else IO.File.Delete(IO.Path.Combine(TestTCP.My.Application.Info.DirectoryPath, "PortBytes.accdb"))
+        If bDatabase Then NewDatabase() Else IO.File.Delete(DatabaseFile())
         Dim fm = TestTCP.My.MyProject.Forms.FrmMain
         fm.Show()
         Return fm

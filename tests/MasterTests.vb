@@ -5,7 +5,7 @@ Public Class MasterTests
     Private Shared Function StartMaster(ByRef db As String, ByRef s As Socket, Optional bRecordError As Boolean = False) As FrmMain
         Dim fm = MainWindowTests.OpenMain()
         Main.bRecordError = bRecordError
-        db = NewDatabase()
+        db = DatabaseFile()
         Sql(db, "INSERT INTO Protocols_Hex VALUES (1, '01*2', NULL, NULL), (2, '0304', 'old', NULL)")
         MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_Xor, EndMark.Add_None)
         Main.nWorkMode = Main.WorkMode.Master
@@ -71,7 +71,7 @@ Public Class MasterTests
     Sub ReportSumsUpAndClears()
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
-                  Dim db = NewDatabase()
+                  Dim db = DatabaseFile()
                   Sql(db, "INSERT INTO RecordError VALUES (1, '100', '09:00:00', '0102'), (2, '200', '09:00:01', '0304')")
                   Main.nRecordTotal = 4
                   Main.nRecordRight = 2

@@ -14,7 +14,7 @@ Public Class ProtocolsTests
     Sub ListsTableOfModeAndSavesEditsAndNewRows()
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
-                  Dim db = NewDatabase()
+                  Dim db = DatabaseFile()
                   Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'abc', NULL, 'one'); INSERT INTO Protocols_Hex VALUES (1, '0102', NULL, 'h')")
                   Dim fp = OpenProtocols(fm)
                   Assert.Equal("Char Protocols Management", fp.Text)
@@ -46,7 +46,7 @@ Public Class ProtocolsTests
     Sub RenumbersAndDeletesOnlyAfterAsking()
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
-                  Dim db = NewDatabase()
+                  Dim db = DatabaseFile()
                   Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'a', NULL, NULL), (2, 'b', NULL, NULL), (4, 'c', NULL, NULL)")
                   Dim fp = OpenProtocols(fm)
                   fp.BtEnlarge.PerformClick()
@@ -73,7 +73,7 @@ Public Class ProtocolsTests
     Sub FormatUpperCasesAndStopsAtBadHexRow()
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
-                  Dim db = NewDatabase()
+                  Dim db = DatabaseFile()
                   Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'ab c', 'x', NULL); INSERT INTO Protocols_Hex VALUES (1, '0a0b', NULL, NULL), (2, '0G', NULL, NULL)")
                   Main.bCapitalize = True
                   Main.bDelSpace = True
@@ -93,7 +93,7 @@ Public Class ProtocolsTests
     Sub ProtocolBoxSpacesTestAndRowHeaderCopy()
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
-                  Dim db = NewDatabase()
+                  Dim db = DatabaseFile()
                   Sql(db, "INSERT INTO Protocols_Hex VALUES (1, '0102', NULL, NULL), (2, '03*4', NULL, NULL)")
                   MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_Xor, EndMark.Add_CR)
                   Main.nWorkMode = Main.WorkMode.Master

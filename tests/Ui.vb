@@ -100,10 +100,14 @@ Module Ui
 
     ''' <summary>A fresh PortBytes.accdb beside the program, made from the shipped schema.</summary>
     Function NewDatabase() As String
-        Dim strFile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "PortBytes.accdb")
+        Dim strFile As String = DatabaseFile()
         If IO.File.Exists(strFile) Then IO.File.Delete(strFile)
         Sql(strFile, IO.File.ReadAllText(IO.Path.Combine(My.Application.Info.DirectoryPath, "PortBytes.sql")))
         Return strFile
+    End Function
+
+    Function DatabaseFile() As String
+        Return IO.Path.Combine(My.Application.Info.DirectoryPath, "PortBytes.accdb")
     End Function
 
     Function Sql(strFile As String, strSql As String) As DataTable
