@@ -68,9 +68,9 @@ Module ByteProcess
         Dim j As Integer = 0
         Dim strResult As String = ""
         strHexChars = NormalizeHexChars(strHexChars)
-        ' For an even length, this is the index of the last pair: "0a1b" gives j = 1 and "0A 1B".
-        ' Empty input gives j = -1, so the loop is skipped and "" is returned.
-        j = strHexChars.Length / 2 - 1
+        ' The index of the last whole pair: "0a1b" gives j = 1 and "0A 1B", and an odd last digit
+        ' is dropped. Empty input gives j = -1, so the loop is skipped and "" is returned.
+        j = strHexChars.Length \ 2 - 1
         For i = 0 To j
             strResult += strHexChars.Substring(i * 2, 2)
 
@@ -189,12 +189,13 @@ Module ByteProcess
     ''' <returns></returns>
     Public Function FourHexCharsToInteger(ByVal strHexChars As String) As Integer
         strHexChars = NormalizeHexChars(strHexChars)
-        ' Any length other than four after removing spaces returns 0, the same as "0000". Four hex
-        ' digits never exceed 65535, so the result is never negative.
+        ' Any length other than four after removing spaces, or a character that is not hex, returns
+        ' 0, the same as "0000". Four hex digits never exceed 65535, so the result is never negative.
         If (strHexChars.Length <> 4) Then
             Return 0
         End If
-        Dim nResult As Integer = Integer.Parse(strHexChars, Globalization.NumberStyles.AllowHexSpecifier)
+        Dim nResult As Integer = 0
+        Integer.TryParse(strHexChars, Globalization.NumberStyles.AllowHexSpecifier, Nothing, nResult)
         Return nResult
     End Function
 
@@ -205,7 +206,8 @@ Module ByteProcess
     ''' <returns></returns>
     Public Function HexCharsToBytes(ByVal strHexChars As String) As Byte()
         strHexChars = NormalizeHexChars(strHexChars)
-        Dim nByteCount As Integer = strHexChars.Length / 2
+        ' An odd last digit is dropped: "0A1" gives {10}.
+        Dim nByteCount As Integer = strHexChars.Length \ 2
         ' Empty input, or a single hex digit, returns Nothing rather than an empty array.
         If (nByteCount < 1) Then
             Return Nothing
@@ -311,8 +313,9 @@ Module ByteProcess
         Dim bData() As Byte = aByteEncoding.GetBytes(strVal)
         For i = 0 To bData.Length - 1
             ' The ASCII encoder writes 63 ('?') for every non-ASCII character, so this looks for
-            ' those substitutes. A literal '?' in the input also returns True.
-            If (bData(i) = 63) Then
+            ' those substitutes; a literal '?' in the input is not one. Up to the first substitute,
+            ' each character gives one byte, so bData(i) comes from strVal(i).
+            If (bData(i) = 63 AndAlso strVal(i) <> "?"c) Then
                 Return True
             End If
         Next
@@ -406,6 +409,9 @@ Module ByteProcess
         ' Decoding needs the same key and bigEndian as Encode_Unicode, since the key bytes are
         ' rebuilt here.
         Dim pByteSource() As Byte = HexCharsToBytes(strEncodedHex)
+        If (pByteSource Is Nothing) Then
+            Return ""
+        End If
         Dim pByteKey() As Byte = unicodeEncoding.GetBytes(strKey)
         Dim k As Integer = 0
 
@@ -420,6 +426,10 @@ Module ByteProcess
         Return unicodeEncoding.GetString(pByteSource)
     End Function
 
+    ' One generator for the module: a new clock-seeded one on each call repeats its values when
+    ' called in quick succession.
+    Private ReadOnly rRandom As New Random()
+
     ''' <summary>
     ''' 返回一个随机字节
     ''' </summary>
@@ -428,10 +438,8 @@ Module ByteProcess
         If (nFrom > nTo Or nFrom < 0 Or nTo > 255) Then
             Return 0
         End If
-        Dim r As New Random()
-        ' Random.Next excludes the upper bound, so the result lies in nFrom to nTo - 1, and the
-        ' defaults never give 255. Equal bounds return nFrom.
-        Return r.[Next](nFrom, nTo)
+        ' Random.Next excludes its upper bound, so nTo + 1 makes the range nFrom to nTo inclusive.
+        Return rRandom.[Next](nFrom, nTo + 1)
     End Function
 
     ''' <summary>
@@ -440,7 +448,7 @@ Module ByteProcess
     ''' <param name="nCount">个数</param>
     ''' <returns></returns>
     Public Function GetRandomBytes(ByVal nCount As Integer) As Byte()
-        Dim r As New Random()
+        Dim r As Random = rRandom
         ' A count below 1 still yields one random byte; the result is never empty.
         If (nCount < 1) Then
             nCount = 1

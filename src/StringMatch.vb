@@ -5,14 +5,15 @@ Module StringMatch
 #Region "Charset Match"
     ''' <summary>
     ''' strRegSet becomes the body of a character class, for example "0-9A-F". An empty strVal never
-    ''' matches because of "+". ignoreCase uppercases both the pattern and the input.
+    ''' matches because of "+". ignoreCase matches without regard to case, and leaves escapes such
+    ''' as "\d" as they are.
     ''' </summary>
     Public Function CheckLegalChars(strVal As String, strRegSet As String, Optional ignoreCase As Boolean = False) As Boolean
         strRegSet = "^[" & strRegSet & "]+$"
 
         If ignoreCase Then
-            Dim Reg1 As New Regex(strRegSet.ToUpper)
-            Return Reg1.IsMatch(strVal.ToUpper)
+            Dim Reg1 As New Regex(strRegSet, RegexOptions.IgnoreCase)
+            Return Reg1.IsMatch(strVal)
         Else
             Dim Reg2 As New Regex(strRegSet)
             Return Reg2.IsMatch(strVal)
@@ -56,7 +57,7 @@ Module StringMatch
     End Function
 
     Public Function MatchDecimal(strDecimal As String) As Boolean
-        Dim strReg As String = "^[+-]{0,1}([0-9]+).([0-9]+)$"
+        Dim strReg As String = "^[+-]{0,1}([0-9]+)(\.[0-9]+){0,1}$"
         Dim reg As New Regex(strReg)
         strDecimal = DeleteThousands(strDecimal)
         Return reg.IsMatch(strDecimal)
@@ -64,9 +65,10 @@ Module StringMatch
 
     Public Function ParseInteger(strText As String) As Integer
         If MatchInt(strText) Then
-            ' Digits beyond the Integer range pass the pattern, and Integer.Parse then throws
-            ' OverflowException.
-            Return Integer.Parse(strText, NumberStyles.AllowLeadingSign Or NumberStyles.AllowThousands)
+            ' Digits beyond the Integer range pass the pattern; TryParse then leaves 0.
+            Dim nValue As Integer = 0
+            Integer.TryParse(strText, NumberStyles.AllowLeadingSign Or NumberStyles.AllowThousands, Nothing, nValue)
+            Return nValue
         Else
             Return 0
         End If
@@ -81,10 +83,10 @@ Module StringMatch
         End If
         Dim decValue As Decimal
 
-        ' Text the pattern rejects yields 0, not an error.
+        ' Text the pattern rejects, or beyond the Decimal range, yields 0, not an error.
         If MatchDecimal(strText) Then
-            decValue = Decimal.Parse(strText, NumberStyles.AllowLeadingSign _
-            Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowThousands)
+            Decimal.TryParse(strText, NumberStyles.AllowLeadingSign _
+            Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowThousands, Nothing, decValue)
         Else
             decValue = 0D
         End If

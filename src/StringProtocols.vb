@@ -8,7 +8,8 @@ Module StringProtocols
         '查看字符串长度是否相同
         If strTarget.Length <> strSource.Length Then Return False
         '查看tmp字符是否为null
-        If chSeg = vbNullChar Then Return True
+        ' A null chSeg means no wildcard, so strings that differ do not match.
+        If chSeg = vbNullChar Then Return False
         '模糊比较，当任一一个为seg，或者二者相同时返回True
         If ignoreCase Then
             strTarget = strTarget.ToUpper()

@@ -156,7 +156,7 @@ Public Class TCP_Client
     ''' only a failed write raises ErrorReceived.
     ''' </summary>
     Public Function SendBytes(ByRef outBuffer() As Byte) As Integer
-        If Not _ns.CanWrite Then
+        If _ns Is Nothing OrElse Not _ns.CanWrite Then
             Return -1
         End If
         Try
@@ -180,14 +180,16 @@ Public Class TCP_Client
 
 #Region "Methods of Reading or Writinging tcp data"
     Public Function ReadBytes() As Byte()
-        If Not _ns.CanRead Then
+        If _ns Is Nothing OrElse Not _ns.CanRead Then
             Return Nothing
         End If
 
-        ' Sized to the bytes waiting now, and an empty array when none are waiting.
+        ' Sized to the bytes waiting now, and an empty array when none are waiting. Bytes that
+        ' arrive later stay for the next read, and the array is cut to the count read.
         Dim InBuffer(0 To Available - 1) As Byte
         Try
-            _ns.Read(InBuffer, 0, Available)
+            Dim nRead As Integer = _ns.Read(InBuffer, 0, InBuffer.Length)
+            ReDim Preserve InBuffer(nRead - 1)
             Return InBuffer
         Catch ex As Exception
             _tcpStatus = TcpStatus.ReadError
@@ -198,6 +200,8 @@ Public Class TCP_Client
 
     Public Function ReadText() As String
         Dim ReceivedBytes() As Byte = ReadBytes()
+        ' ReadBytes gives Nothing when the stream cannot be read or the read failed.
+        If ReceivedBytes Is Nothing Then Return ""
         Return Encoding.ASCII.GetString(ReceivedBytes)
     End Function
 

@@ -12,14 +12,18 @@ Module TCP_Module
 #Region "——Http Methods"
     ''' <summary>
     ''' Has no Try, so request and decoding errors reach the caller. strEncode must be a name that
-    ''' Encoding.GetEncoding accepts, and the whole body is read as one string.
+    ''' Encoding.GetEncoding accepts, and the whole body is read as one string. The response and
+    ''' its reader are closed on return, so the connection goes back to the pool.
     ''' </summary>
     Public Function GetHttpPage(ByVal strHttpPage As String, Optional ByVal strEncode As String = "GB2312") As String
         Dim req As WebRequest = WebRequest.Create(strHttpPage)
-        Dim rspStream As IO.Stream = req.GetResponse.GetResponseStream
+        Using rsp As WebResponse = req.GetResponse
+            Dim rspStream As IO.Stream = rsp.GetResponseStream
 
-        Dim sr As New IO.StreamReader(rspStream, System.Text.Encoding.GetEncoding(strEncode))
-        Return sr.ReadToEnd
+            Using sr As New IO.StreamReader(rspStream, System.Text.Encoding.GetEncoding(strEncode))
+                Return sr.ReadToEnd
+            End Using
+        End Using
 
     End Function
 #End Region
@@ -43,6 +47,8 @@ Module TCP_Module
             Return "OK"
         Catch ex As Exception
             Return "ERR"
+        Finally
+            client.Dispose()
         End Try
     End Function
 #End Region
@@ -101,8 +107,11 @@ Module TCP_Module
         Return HostNameToIPAddress(GetLocalHostName, ipVersion)
     End Function
 
+    ''' <summary>
+    ''' Returns an empty string when this machine's name has no address of that family.
+    ''' </summary>
     Public Function GetLocalIPString(Optional ByVal ipVersion As AddressFamily = Sockets.AddressFamily.InterNetwork) As String
-        Return GetLocalIPAddress(ipVersion).ToString
+        Return HostNameToIPString(GetLocalHostName, ipVersion)
     End Function
 
     ''' <summary>

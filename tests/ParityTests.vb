@@ -17,6 +17,8 @@ Public Class ParityTests
                   Assert.Equal("840A", calc(fp.Rb_CRC, "010300000001"))
                   Assert.Equal("FBF9", calc(fp.Rb_CheckSum, "01020304"))
                   Assert.Equal("3", calc(fp.Rb_Length, "0A1B2C"))
+                  ' An odd last digit is left out.
+                  Assert.Equal("01", calc(fp.Rb_Xor, "012"))
                   ' Main data is used in hex mode.
                   MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_None, EndMark.Add_None)
                   fm.TxtData.Text = "1234"
@@ -39,6 +41,9 @@ Public Class ParityTests
                   Assert.Equal("A", transform(fp.Rb_Unicode_Little, "", "4100"))
                   fp.TxtString.Clear()
                   fp.TxtHex.Text = "0a1b"
+                  fp.BtSplit.PerformClick()
+                  Assert.Equal("0A 1B", fp.TxtHex.Text)
+                  fp.TxtHex.Text = "0a1b2"
                   fp.BtSplit.PerformClick()
                   Assert.Equal("0A 1B", fp.TxtHex.Text)
               End Sub)
