@@ -168,12 +168,12 @@ Public Class ADO_NET_ACCESS
 
     Public Function WriteData() As Integer
         ' The builder derives these commands from the SELECT, so the query must return a key
-        ' column.
-        Dim builder As New OleDbCommandBuilder(_adapter)
-        _adapter.UpdateCommand = builder.GetUpdateCommand()
-        _adapter.DeleteCommand = builder.GetDeleteCommand()
-        _adapter.InsertCommand = builder.GetInsertCommand()
+        ' column; without one, or without a table, the write fails like any other.
         Try
+            Dim builder As New OleDbCommandBuilder(_adapter)
+            _adapter.UpdateCommand = builder.GetUpdateCommand()
+            _adapter.DeleteCommand = builder.GetDeleteCommand()
+            _adapter.InsertCommand = builder.GetInsertCommand()
             _adapter.Update(_ds, _dt.TableName)
             _strErrorWrite = ""
             ' Returns 0 on success and -1 on failure, with the message in ErrorWrite.
@@ -187,18 +187,30 @@ Public Class ADO_NET_ACCESS
     '若欄位值是數值型的，則作擴增
     Public Sub EnlargeID(Optional ByVal nColumn As Integer = 0)
         Dim nValue As Integer
+        Dim nMin As Integer = Integer.MaxValue, nMax As Integer = Integer.MinValue
 
         _nRecords = _dt.Rows.Count '筆數的數目
         ' Only the first row's value is tested. An empty table skips the test, and the loop then
-        ' does nothing.
-        If _nRecords >= 1 AndAlso IsNumeric(_dt.Rows(0)(nColumn)) = False Then Return
+        ' does nothing. A deleted row is left as it is.
+        If _nRecords >= 1 AndAlso _dt.Rows(0).RowState <> DataRowState.Deleted AndAlso IsNumeric(_dt.Rows(0)(nColumn)) = False Then Return
+        ' The range takes in the values still stored for deleted and edited rows until the write.
+        For Each row As DataRow In _dt.Rows
+            For Each nVersion As DataRowVersion In {DataRowVersion.Original, DataRowVersion.Current}
+                If Not row.HasVersion(nVersion) Then Continue For
+                nValue = CInt(row(nColumn, nVersion))
+                nMin = Math.Min(nMin, nValue)
+                nMax = Math.Max(nMax, nValue)
+            Next
+        Next
 
         For n As Integer = 0 To _nRecords - 1
+            If _dt.Rows(n).RowState = DataRowState.Deleted Then Continue For
             nValue = CInt(_dt.Rows(n)(nColumn))
-            ' Doubling keeps distinct values distinct and in order, and adding the row count moves
-            ' them past the old range. For example, IDs 1, 2, 3 in 3 rows become 5, 7, 9, which
-            ' clash with none of the old values.
-            _dt.Rows(n)(nColumn) = nValue * 2 + _nRecords
+            ' Doubling keeps distinct values distinct and in order, and the offset, at least the
+            ' row count, moves the smallest past the largest old value, so no new value clashes
+            ' with an old one. For example, IDs 1, 2, 3 in 3 rows become 5, 7, 9, and IDs 1, 4 in 2
+            ' rows become 5, 11.
+            _dt.Rows(n)(nColumn) = nValue * 2 + Math.Max(_nRecords, nMax - nMin * 2 + 1)
         Next
 
     End Sub

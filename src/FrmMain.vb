@@ -208,6 +208,8 @@ Public Class FrmMain
             End With
 
             If myDataError.WriteData() = -1 Then
+                ' The row that was not written goes, so the next error takes its place.
+                dtError.Rows.RemoveAt(nRecordsError)
                 MessageBox.Show(myDataError.ErrorWrite, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
                 ' Both counters advance only after a successful write.
@@ -238,11 +240,13 @@ Public Class FrmMain
 
         If bSound Then My.Computer.Audio.Play(My.Resources.Windows_Ding, AudioPlayMode.Background)
 
-        If nWorkMode = WorkMode.Master AndAlso bRecordProtocol Then
+        ' Replies are saved only with protocol rows loaded, and errors only with the error table
+        ' loaded; without the database neither is.
+        If nWorkMode = WorkMode.Master AndAlso bRecordProtocol AndAlso nRecords > 0 Then
             ProcessAutoMasterSaveSlave(strParity)
         End If
 
-        If bRecordError Then
+        If bRecordError AndAlso Not dtError Is Nothing Then
             ProcessRecordError(strParity, strOriginHex)
         End If
     End Sub
@@ -255,8 +259,12 @@ Public Class FrmMain
         Dim strData As String
         Dim strParity As String
 
-        ' A row with no Master value sends nothing, and nCurrentRow is left unchanged.
-        If IsDBNull(dt.Rows(nCurrentRow)("Master")) Then Exit Sub
+        ' A row with no Master value sends nothing and is skipped.
+        If IsDBNull(dt.Rows(nCurrentRow)("Master")) Then
+            nCurrentRow += 1
+            If nCurrentRow = nRecords Then nCurrentRow = 0
+            Exit Sub
+        End If
         strData = RandomPackage(CStr(dt.Rows(nCurrentRow)("Master")), bAsteriskHex)
 
         If nDisplayMode = CommonParity.DisplayMode.CharMode Then

@@ -180,16 +180,16 @@ Public Class FrmProtocols
 
     Private Sub BtEnlarge_Click(sender As Object, e As EventArgs) Handles BtEnlarge.Click
         myData.EnlargeID(0)
-        myData.WriteData()
-        bDataChanged = False
+        bDataChanged = True
+        SaveChanges()
     End Sub
 
     Private Sub BtNormal_Click(sender As Object, e As EventArgs) Handles BtNormal.Click
         ' Reloads before renumbering, so NormalID works on the stored rows.
         RefreshData()
         myData.NormalID(0)
-        myData.WriteData()
-        bDataChanged = False
+        bDataChanged = True
+        SaveChanges()
     End Sub
 
     Private Sub BtDeleteAll_Click(sender As Object, e As EventArgs) Handles BtDeleteAll.Click
@@ -220,9 +220,11 @@ Public Class FrmProtocols
         Dim stProto As String
         Dim n, m As Integer
 
-        ' Covers the nRecords rows counted at the last RefreshData. Any invalid hex entry stops
-        ' the loop before WriteData, but rows already changed in dt stay changed.
-        For n = 0 To nRecords - 1
+        ' Covers the rows in dt now, with those added or deleted since the last RefreshData; a
+        ' deleted row is skipped. Any invalid hex entry stops the loop before WriteData, but rows
+        ' already changed in dt stay changed.
+        For n = 0 To dt.Rows.Count - 1
+            If dt.Rows(n).RowState = DataRowState.Deleted Then Continue For
             For m = 1 To 2
                 If m = 1 Then
                     stProto = "Master"

@@ -127,7 +127,11 @@ Public Class FrmReport
             MessageBox.Show(MyData_Error.ErrorWrite, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
+        ' Binding the new table makes the grid's columns again, so their names and widths are set
+        ' again too.
         RefreshData_Error()
+        Format_DGV_Error()
+        SetParameters_DGV_Error()
     End Sub
 
     'REPORT
@@ -158,8 +162,11 @@ Public Class FrmReport
             MessageBox.Show(MyData_Report.ErrorWrite, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        ' Reload after the write so the grid shows the stored values.
+        ' Reload after the write so the grid shows the stored values, with its column names and
+        ' widths set again.
         RefreshData_Report()
+        Format_DGV_Report()
+        SetParameters_DGV_Report()
         ' With no end time recorded, the current time closes the shown test range.
         If strEndTime = "" Then
             Me.Text = "Error Records (test from " & strStartTime & " to " & Now.ToString("H:mm:ss") & ")"
@@ -182,6 +189,8 @@ Public Class FrmReport
             Exit Sub
         End If
         RefreshData_Report()
+        Format_DGV_Report()
+        SetParameters_DGV_Report()
         Dgv_Report.CurrentCell = Nothing
     End Sub
 

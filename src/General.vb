@@ -149,6 +149,7 @@ Module General
             Return 0
         Else
             subkey = CStr(rk.GetValue(String.Empty))  '获取子键的默认值
+            rk.Close()
             ' With no dot, LastIndexOf gives -1, so +1 keeps the whole value.
             subkey = subkey.Substring(subkey.LastIndexOf(".") + 1)
             Select Case subkey

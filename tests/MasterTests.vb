@@ -1,12 +1,15 @@
 ''' <summary>Master mode, Record Error and the report, on a database made from the shipped schema.</summary>
 Public Class MasterTests
 
-    ''' <summary>Hex mode with XOR, Master work mode, a one-second interval, and two protocol rows.</summary>
+    ''' <summary>
+    ''' Hex mode with XOR, Master work mode, a one-second interval, and three protocol rows, the last
+    ''' with no Master, which is skipped.
+    ''' </summary>
     Private Shared Function StartMaster(ByRef db As String, ByRef s As Socket, Optional bRecordError As Boolean = False) As FrmMain
         Dim fm = MainWindowTests.OpenMain()
         Main.bRecordError = bRecordError
         db = DatabaseFile()
-        Sql(db, "INSERT INTO Protocols_Hex VALUES (1, '01*2', NULL, NULL), (2, '0304', 'old', NULL)")
+        Sql(db, "INSERT INTO Protocols_Hex VALUES (1, '01*2', NULL, NULL), (2, '0304', 'old', NULL), (3, NULL, NULL, NULL)")
         MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_Xor, EndMark.Add_None)
         Main.nWorkMode = Main.WorkMode.Master
         Main.bAsteriskHex = True
@@ -52,6 +55,11 @@ Public Class MasterTests
         RunUI(Sub()
                   Dim fm = StartMaster(db, s, True)
                   Exchange(s, New Byte() {&HAA, &HBB, &H11})
+                  ' A stored row with the same ID makes the first save fail; the next error takes
+                  ' its place once it is gone.
+                  Sql(db, "INSERT INTO RecordError VALUES (1, '0', '00:00:00', 'old')")
+                  Assert.Contains("UNIQUE", AnswerBox(Sub() Exchange(s, New Byte() {&HEE, &HFF, 0}), DialogResult.OK))
+                  Sql(db, "DELETE FROM RecordError")
                   Exchange(s, New Byte() {&HCC, &HDD, 0})
                   fm.Item_Close.PerformClick()
                   Dim dt = Sql(db, "SELECT * FROM RecordError")
@@ -62,7 +70,7 @@ Public Class MasterTests
                   Assert.Matches("^\d\d:\d\d:\d\d$", dt.Rows(0)("Time1").ToString)
                   Assert.Equal(1, Main.nRecordRight)
                   Assert.Equal(1, Main.nRecordError)
-                  Assert.Equal(2, Main.nRecordTotal)
+                  Assert.Equal(3, Main.nRecordTotal)
                   s.Close()
               End Sub)
     End Sub
@@ -93,6 +101,23 @@ Public Class MasterTests
                               Assert.Equal("0 0 0 0 %", String.Join(" ", r("nTotal"), r("nRight"), r("nWrong"), r("nNoResponse"), r("Ratio")))
                               fr.BtOK.PerformClick()
                           End Sub)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Sub WithoutDatabaseRepliesAreShownAndNotRecorded()
+        RunUI(Sub()
+                  Dim fm = MainWindowTests.OpenMain(False)
+                  MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_None, EndMark.Add_None)
+                  Main.nWorkMode = Main.WorkMode.Master
+                  Main.bRecordProtocol = True
+                  Main.bRecordError = True
+                  Dim s = MainWindowTests.Connect(fm, StartPeer())
+                  s.Send(New Byte() {&H12, &HAB})
+                  Assert.True(WaitFor(Function() fm.TxtData.Text = "12AB"))
+                  Pump(100)
+                  fm.Item_Close.PerformClick()
+                  s.Close()
               End Sub)
     End Sub
 

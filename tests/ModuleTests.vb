@@ -1,4 +1,4 @@
-''' <summary>Rules of the number and connection helpers that the forms call.</summary>
+''' <summary>Rules of the number, connection and database helpers that the forms call.</summary>
 Public Class ModuleTests
 
     <Fact>
@@ -48,5 +48,12 @@ Public Class ModuleTests
         Finally
             web.Stop()
         End Try
+    End Sub
+
+    <Fact>
+    Sub WriteWithoutKeyColumnFailsWithMessage()
+        Dim d As New ADO_NET_ACCESS(NewDatabase(), "SELECT nTotal FROM TestReport")
+        Assert.Equal(-1, d.WriteData())
+        Assert.NotEqual("", d.ErrorWrite)
     End Sub
 End Class

@@ -66,6 +66,14 @@ Public Class ProtocolsTests
                   Assert.Equal("Are you sure?", AnswerBox(Sub() fp.BtDeleteAll.PerformClick(), DialogResult.Yes))
                   Assert.Equal("", Masters(db, "Protocols_Char"))
                   Assert.Equal(0, Main.GetValidRowsOfDataGridView(fp.Dgv) + 1)
+
+                  ' New IDs pass every stored one, that of a row deleted but not yet written too.
+                  Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'a', NULL, NULL), (4, 'b', NULL, NULL), (5, 'c', NULL, NULL)")
+                  fp.Close()
+                  fp = OpenProtocols(fm)
+                  CType(fp.Dgv.DataSource, BindingSource).RemoveAt(2)
+                  Assert.Null(AnswerBox(Sub() fp.BtEnlarge.PerformClick(), DialogResult.OK))
+                  Assert.Equal("6=a,12=b", Masters(db, "Protocols_Char"))
               End Sub)
     End Sub
 
@@ -74,13 +82,26 @@ Public Class ProtocolsTests
         RunUI(Sub()
                   Dim fm = MainWindowTests.OpenMain()
                   Dim db = DatabaseFile()
-                  Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'ab c', 'x', NULL); INSERT INTO Protocols_Hex VALUES (1, '0a0b', NULL, NULL), (2, '0G', NULL, NULL)")
+                  Sql(db, "INSERT INTO Protocols_Char VALUES (1, 'ab c', 'x', NULL), (2, 'de f', NULL, NULL); INSERT INTO Protocols_Hex VALUES (1, '0a0b', NULL, NULL), (2, '0G', NULL, NULL)")
                   Main.bCapitalize = True
                   Main.bDelSpace = True
                   Dim fp = OpenProtocols(fm)
                   Assert.Equal("Format OK!", AnswerBox(Sub() fp.BtFormat.PerformClick(), DialogResult.OK))
-                  Assert.Equal("1=ABC", Masters(db, "Protocols_Char"))
+                  Assert.Equal("1=ABC,2=DEF", Masters(db, "Protocols_Char"))
                   Assert.Equal("X", Sql(db, "SELECT Slave FROM Protocols_Char").Rows(0)(0))
+                  ' Rows deleted, whether written or not, and rows added since the form loaded.
+                  Dim bs = CType(fp.Dgv.DataSource, BindingSource)
+                  bs.RemoveAt(0)
+                  Raise(fp.Dgv, "OnRowValidated", New DataGridViewCellEventArgs(1, 0))
+                  For Each r In {"3,gh", "4,ij"}
+                      Dim row = CType(bs.AddNew(), DataRowView)
+                      row("ID") = CInt(r.Split(","c)(0))
+                      row("Master") = r.Split(","c)(1)
+                      row.EndEdit()
+                  Next
+                  bs.RemoveAt(0)
+                  Assert.Equal("Format OK!", AnswerBox(Sub() fp.BtFormat.PerformClick(), DialogResult.OK))
+                  Assert.Equal("3=GH,4=IJ", Masters(db, "Protocols_Char"))
                   fp.Close()
                   MainWindowTests.SetModes(fm, DisplayMode.HexMode, CheckMode.Chk_None, EndMark.Add_None)
                   fp = OpenProtocols(fm)
