@@ -448,13 +448,12 @@ Module ByteProcess
     ''' <param name="nCount">个数</param>
     ''' <returns></returns>
     Public Function GetRandomBytes(ByVal nCount As Integer) As Byte()
-        Dim r As Random = rRandom
         ' A count below 1 still yields one random byte; the result is never empty.
         If (nCount < 1) Then
             nCount = 1
         End If
         Dim obBytes(nCount - 1) As Byte
-        r.NextBytes(obBytes)
+        rRandom.NextBytes(obBytes)
         Return obBytes
     End Function
 

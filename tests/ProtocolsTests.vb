@@ -93,10 +93,10 @@ Public Class ProtocolsTests
                   Dim bs = CType(fp.Dgv.DataSource, BindingSource)
                   bs.RemoveAt(0)
                   Raise(fp.Dgv, "OnRowValidated", New DataGridViewCellEventArgs(1, 0))
-                  For Each r In {"3,gh", "4,ij"}
+                  For Each r In {(3, "gh"), (4, "ij")}
                       Dim row = CType(bs.AddNew(), DataRowView)
-                      row("ID") = CInt(r.Split(","c)(0))
-                      row("Master") = r.Split(","c)(1)
+                      row("ID") = r.Item1
+                      row("Master") = r.Item2
                       row.EndEdit()
                   Next
                   bs.RemoveAt(0)
