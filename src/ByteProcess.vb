@@ -143,9 +143,9 @@ Module ByteProcess
             Return strCharsAsBigEndian
         Else
             ' Little endian swaps the two byte pairs: 0x1234 gives "3412", and 1 gives "0100".
-            Dim str1st2Char As String = strCharsAsBigEndian.Substring(2)
-            Dim str3rd4Char As String = strCharsAsBigEndian.Substring(0, 2)
-            Return str1st2Char + str3rd4Char
+            Dim str3rd4Char As String = strCharsAsBigEndian.Substring(2)
+            Dim str1st2Char As String = strCharsAsBigEndian.Substring(0, 2)
+            Return str3rd4Char + str1st2Char
         End If
     End Function
 

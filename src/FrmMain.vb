@@ -22,7 +22,7 @@ Public Class FrmMain
     Public Delegate Sub DelegateTCP_Data()
     Public Delegate Sub DelegateTCP_Event()
     Dim ReadOnly dTCP_Data As New DelegateTCP_Data(AddressOf ProcessTCP_Data)
-    Dim ReadOnly DTCP_Event As New DelegateTCP_Event(AddressOf ProcessTCP_Event)
+    Dim ReadOnly dTCP_Event As New DelegateTCP_Event(AddressOf ProcessTCP_Event)
 
     Private Sub RefreshData()
         ' A query that returns no tables ends the application after the message.
@@ -255,7 +255,7 @@ Public Class FrmMain
     ''' Sends one Master packet from the protocol table on each tick, every 2000 ms. This runs only
     ''' in Master mode with at least one record.
     ''' </summary>
-    Private Sub timer_Master_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Master.Tick
+    Private Sub Timer_Master_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Master.Tick
         Dim strData As String
         Dim strParity As String
 
@@ -492,7 +492,7 @@ Public Class FrmMain
     ''' </summary>
     Private Sub OClient_Connected(sender As Object) Handles oClient.Connected
         strEvent = "Connected"
-        Invoke(DTCP_Event)
+        Invoke(dTCP_Event)
     End Sub
 
     Private Sub OClient_DataReceived(sender As Object) Handles oClient.DataReceived
@@ -504,7 +504,7 @@ Public Class FrmMain
         ' Invoke throws if the form's handle is gone, as during close. That exception is dropped
         ' so a late error event cannot crash shutdown.
         Try
-            Invoke(DTCP_Event)
+            Invoke(dTCP_Event)
         Catch ex As Exception
         End Try
     End Sub

@@ -169,7 +169,7 @@ Public Class FrmSetup
     End Sub
     '/////////////////////////////////////////////////////////////////////////
     Private Sub BtOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtOK.Click
-        Dim i As Boolean
+        Dim bReceiveEnabled As Boolean
         '------------------------------------------------
         strRemoteHost = TxtRemoteHost.Text
         nRemotePort = ParseInteger(TxtRemotePort.Text)
@@ -186,10 +186,10 @@ Public Class FrmSetup
             ' A delay below 10 ms is raised to 10. With four digits the most is 9999.
             If nDelay < 10 Then nDelay = 10
             'Close Delay Timer and re-open ---------------'
-            i = .Timer_Receive.Enabled
+            bReceiveEnabled = .Timer_Receive.Enabled
             .Timer_Receive.Enabled = False
             .Timer_Receive.Interval = nDelay
-            .Timer_Receive.Enabled = i
+            .Timer_Receive.Enabled = bReceiveEnabled
             '-----------------------------------------------
             nInterval = ParseInteger(TxtInterval.Text)
             ' Outside 1000 to 6000 ms the interval falls back to 2000, not to the nearer bound:

@@ -141,7 +141,7 @@ Module General
         '                            2007--"12"；2010--"14"；2013--"15"；2016--"16"
 
         Const KEY_NAME As String = "\Excel.Application\CurVer"  'Office版本信息在该子键下的默认值中
-        Dim subkey, strVer As String
+        Dim subkey As String, nVer As Integer
         Dim rk As RegistryKey = Nothing
 
         rk = Registry.ClassesRoot.OpenSubKey(KEY_NAME, False)   '"以只读方式"打开指定的子键
@@ -153,16 +153,16 @@ Module General
             ' With no dot, LastIndexOf gives -1, so +1 keeps the whole value.
             subkey = subkey.Substring(subkey.LastIndexOf(".") + 1)
             Select Case subkey
-                Case "7" : strVer = 95
-                Case "8" : strVer = 97
-                Case "9" : strVer = 2000
-                Case "10" : strVer = 2002 'XP
-                Case "11" : strVer = 2003
-                Case "12" : strVer = 2007
-                Case "14" : strVer = 2010
-                Case Else : strVer = -1
+                Case "7" : nVer = 95
+                Case "8" : nVer = 97
+                Case "9" : nVer = 2000
+                Case "10" : nVer = 2002 'XP
+                Case "11" : nVer = 2003
+                Case "12" : nVer = 2007
+                Case "14" : nVer = 2010
+                Case Else : nVer = -1
             End Select
-            Return strVer
+            Return nVer
         End If
     End Function
 

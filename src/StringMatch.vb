@@ -75,10 +75,10 @@ Module StringMatch
     End Function
 
     Public Function ParseDecimal(strText As String) As Decimal
-        Dim IsPercerntage As Boolean = False
+        Dim IsPercentage As Boolean = False
         ' A trailing "%" divides the value by 100, so "12.5%" gives 0.125.
         If strText.EndsWith("%") Then
-            IsPercerntage = True
+            IsPercentage = True
             strText = strText.Substring(0, strText.Length - 1)
         End If
         Dim decValue As Decimal
@@ -91,7 +91,7 @@ Module StringMatch
             decValue = 0D
         End If
 
-        If IsPercerntage Then
+        If IsPercentage Then
             Return decValue / 100D
         Else
             Return decValue

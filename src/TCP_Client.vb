@@ -107,8 +107,8 @@ Public Class TCP_Client
 #End Region
 
 #Region "Methods of Constructor"
-    Public Sub New(ByVal strRmoteHost As String, ByVal nRemotePort As Integer)
-        _remoteHost = strRmoteHost
+    Public Sub New(ByVal strRemoteHost As String, ByVal nRemotePort As Integer)
+        _remoteHost = strRemoteHost
         _remotePort = nRemotePort
     End Sub
 #End Region
@@ -178,7 +178,7 @@ Public Class TCP_Client
 
 #End Region
 
-#Region "Methods of Reading or Writinging tcp data"
+#Region "Methods of Reading or Writing tcp data"
     Public Function ReadBytes() As Byte()
         If _ns Is Nothing OrElse Not _ns.CanRead Then
             Return Nothing
