@@ -13,7 +13,7 @@ Module ByteProcess
     ''' <param name="strData"></param>
     ''' <param name="chSeg"></param>
     ''' <returns></returns>
-    Public Function InsertCharToString(ByVal strData As String, Optional ByVal chSeg As Char = " "c) As Object
+    Public Function InsertCharToString(ByVal strData As String, Optional ByVal chSeg As Char = " "c) As String
         ' Puts chSeg between every single character, not every pair: "0A1B" becomes "0 A 1 B". No
         ' separator follows the last character.
         Dim strResult As String = ""
@@ -53,9 +53,7 @@ Module ByteProcess
     ''' <returns></returns>
     Public Function NormalizeHexChars(ByVal strHexChars As String) As String
         ' Only spaces are removed; tabs and line breaks remain.
-        Dim strResult As String = TrimAllChar(strHexChars, " ", "")
-        strResult = strResult.ToUpper()
-        Return strResult
+        Return TrimAllChar(strHexChars, " ", "").ToUpper()
     End Function
 
     ''' <summary>
@@ -227,7 +225,6 @@ Module ByteProcess
     ''' <param name="bData">字节数组数据</param>
     ''' <returns></returns>
     Public Function BytesToString(ByRef bData() As Byte) As String
-        Dim strResult As String = ""
         Dim aByteEncoding As ASCIIEncoding = New ASCIIEncoding()
         ' Nothing, as HexCharsToBytes returns for empty input, gives "".
         If (IsNothing(bData)) Then
@@ -235,8 +232,7 @@ Module ByteProcess
         End If
         ' ASCIIEncoding decodes each byte above 0x7F as '?', so non-ASCII data does not survive
         ' the round trip.
-        strResult = aByteEncoding.GetString(bData)
-        Return strResult
+        Return aByteEncoding.GetString(bData)
     End Function
 
     ''' <summary>
@@ -357,8 +353,7 @@ Module ByteProcess
             Return ""
         End If
         Dim bData() As Byte = HexCharsToBytes(strHexChars)
-        Dim strUnicode As String = unicodeEncoding.GetString(bData)
-        Return strUnicode
+        Return unicodeEncoding.GetString(bData)
     End Function
 
     ''' <summary>
@@ -439,7 +434,7 @@ Module ByteProcess
             Return 0
         End If
         ' Random.Next excludes its upper bound, so nTo + 1 makes the range nFrom to nTo inclusive.
-        Return rRandom.[Next](nFrom, nTo + 1)
+        Return rRandom.Next(nFrom, nTo + 1)
     End Function
 
     ''' <summary>
@@ -491,8 +486,7 @@ Module ByteProcess
         End If
         Dim bFlag As Byte = Math.Pow(2, nBit)
         ' Example: 0x01 with bit 3 gives 0x09.
-        Dim bResult As Byte = bData Or bFlag
-        Return bResult
+        Return bData Or bFlag
     End Function
 
     ''' <summary>
@@ -508,8 +502,7 @@ Module ByteProcess
         ' XOR with 0xFF inverts the mask so only the target bit is cleared: bit 2 gives 0xFB, and
         ' 0x0F becomes 0x0B.
         Dim bFlag As Byte = Math.Pow(2, nBit) Xor &HFF
-        Dim bResult As Byte = bData And bFlag
-        Return bResult
+        Return bData And bFlag
     End Function
 
 End Module

@@ -318,7 +318,7 @@ Public Class FrmMain
         Dim strData As String = TxtData.Text
 
         If nDisplayMode = CommonParity.DisplayMode.CharMode Then
-            strData = CStr(InsertCharToString(strData, " "c))
+            strData = InsertCharToString(strData, " "c)
             If bCapitalize Then strData = strData.ToUpper
         Else
             ' Hex text must consist only of the characters in "0-9A-F " before spaces are inserted

@@ -166,7 +166,7 @@ Module ParityProcess
         ' Bits above 16 are the carries folded back into the low word.
         Dim total2 As UInt32 = CUInt(nTotal \ 256 \ 256 And &HFFFF&)
         Dim value As UInt32 = CUInt(Not (total1 + total2) And &HFFFF)
-        Return WordToHexChars(CUShort(value), False) '注意高低字节顺序的变化：低字节在前，高字节在后
+        Return WordToHexChars(value, False) '注意高低字节顺序的变化：低字节在前，高字节在后
     End Function
 
     ''' <summary>

@@ -5,16 +5,14 @@ Module StringModule
         If strVal.Length = 0 OrElse chSegs.Length = 0 Then Return Nothing
 
         Dim chDelimiter() As Char = chSegs.ToCharArray
-        Dim nSegment() As String = strVal.Split(chDelimiter, StringSplitOptions.RemoveEmptyEntries)
-        Return nSegment
+        Return strVal.Split(chDelimiter, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     Public Function GetNumString(strVal As String, chSegs As String, nIndex As Integer) As String
         Dim nSegment() As String = GetStringArray(strVal, chSegs)
         If nSegment Is Nothing Then Return ""
-        Dim iLength As Integer = nSegment.Length
         ' nIndex counts only non-empty pieces. Past the end it gives "".
-        If nIndex >= iLength Then Return ""
+        If nIndex >= nSegment.Length Then Return ""
         Return nSegment(nIndex)
     End Function
 
