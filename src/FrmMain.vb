@@ -252,8 +252,8 @@ Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Sends one Master packet from the protocol table on each tick, every 2000 ms. This runs only
-    ''' in Master mode with at least one record.
+    ''' Sends one Master packet from the protocol table on each tick, every Interval ms (2000 until
+    ''' Setup's OK sets it). This runs only in Master mode with at least one record.
     ''' </summary>
     Private Sub Timer_Master_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Master.Tick
         Dim strData As String

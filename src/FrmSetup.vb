@@ -89,7 +89,7 @@ Public Class FrmSetup
         ' Record Error is offered only in Master mode with a check mode or end mark set; otherwise
         ' it is also unticked so no stale choice is kept. The group and work-mode handlers repeat
         ' this rule.
-        If (nCheckMode <> CommonParity.CheckMode.Chk_None Or nEndMark <> 0) And nWorkMode = WorkMode.Master Then
+        If (nCheckMode <> CommonParity.CheckMode.Chk_None Or nEndMark <> CommonParity.EndMark.Add_None) And nWorkMode = WorkMode.Master Then
             ChkRecordError.Enabled = True
         Else
             ChkRecordError.Enabled = False
@@ -173,8 +173,8 @@ Public Class FrmSetup
         '------------------------------------------------
         strRemoteHost = TxtRemoteHost.Text
         nRemotePort = ParseInteger(TxtRemotePort.Text)
-        ' A port below 1 is replaced by 110.
-        If nRemotePort < 1 Then nRemotePort = 110
+        ' A port below 1 is replaced by POP3_PORT (110).
+        If nRemotePort < 1 Then nRemotePort = POP3_PORT
         '----------------------------------------------------
         If Rb_DisplayChar.Checked Then
             nDisplayMode = CommonParity.DisplayMode.CharMode
